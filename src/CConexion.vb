@@ -114,6 +114,10 @@ Public Class CConexion
     End Sub
 
     Public Function EjecutaQuery(ByVal SQL As String) As DataSet
+        Dim ds As New DataSet
+        _adaptador.SelectCommand = New SqlCommand(SQL, _coneccion)
+        _adaptador.Fill(ds)
+        Return ds
     End Function
 
 
