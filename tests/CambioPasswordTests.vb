@@ -6,6 +6,7 @@ Public Class CambioPasswordTests
 
     Private Const Usuario As String = "prueba"
     Private Const Actual As String = "Actual#2026"
+    Private Const Argumento As String = Usuario & "," & Actual & ",op"
     Private programa As Process
 
     Public Sub New()
@@ -28,12 +29,12 @@ Public Class CambioPasswordTests
 
     <Fact>
     Public Sub ArrancaConLaVentana()
-        programa = Inicia(Usuario & "," & Actual & ",op")
+        programa = Inicia(Argumento)
     End Sub
 
     <Fact>
     Public Sub CambiaElPassword()
-        programa = Inicia(Usuario & "," & Actual & ",op")
+        programa = Inicia(Argumento)
         Teclea("Nuevo#2027", "Nuevo#2027")
         Assert.True(Espera("^MINDS$"))
         Xdotool("key", "Return")
@@ -54,7 +55,7 @@ Public Class CambioPasswordTests
     <InlineData("Usado#2025", "Usado#2025")>
     Public Sub RechazaSinCambiar(ByVal pass1 As String, ByVal pass2 As String)
         Dim antes As String = Estado()
-        programa = Inicia(Usuario & "," & Actual & ",op")
+        programa = Inicia(Argumento)
         Teclea(pass1, pass2)
         Assert.True(Espera("^MINDS$"))
         CierraMensaje("^MINDS$")
@@ -67,7 +68,7 @@ Public Class CambioPasswordTests
     ''' </summary>
     <Fact>
     Public Sub ComplejidadRetieneElFoco()
-        programa = Inicia(Usuario & "," & Actual & ",op")
+        programa = Inicia(Argumento)
         Xdotool("key", "Tab")
         Assert.True(Espera("^Password Incorrecto$"))
         CierraMensaje("^Password Incorrecto$")
@@ -80,7 +81,7 @@ Public Class CambioPasswordTests
     <Fact>
     Public Sub CancelarTerminaSinCambiar()
         Dim antes As String = Estado()
-        programa = Inicia(Usuario & "," & Actual & ",op")
+        programa = Inicia(Argumento)
         Xdotool("type", "Valid#2027")
         Xdotool("key", "Tab", "Tab", "Tab", "Return")
         Assert.True(programa.WaitForExit(20000))
