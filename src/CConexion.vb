@@ -45,9 +45,8 @@ Public Class CConexion
                     sLine = sr.ReadLine.ToString
                     ' Keys are recognised by their first three letters, case-insensitive, so
                     ' BASEDATOS, PASSWORD, SERVIDOR, TIPOSERVIDORMD and USUARIO all match. A
-                    ' trimmed line shorter than three characters throws, which stops reading and
-                    ' leaves _cadena unchanged.
-                    StrParam = sLine.Trim.Substring(0, 3).ToUpper
+                    ' trimmed line shorter than three characters matches none.
+                    StrParam = Left(sLine.Trim, 3).ToUpper
                     Select Case StrParam
                         Case "BAS"
                             DB = BuscaValores(sLine, "=")
@@ -175,9 +174,9 @@ Public Class CConexion
 
             For i = 0 To StrArreglo.Length() - 1
 
-                ' A line without "=" makes Substring throw. Lines with any other key are written
-                ' back as the key alone, without "=" or a value.
-                StrLinea = StrArreglo(i).Substring(0, StrArreglo(i).IndexOf("="c))
+                ' A line without "=" is written back as it is. Lines with any other key are
+                ' written back as the key alone, without "=" or a value.
+                StrLinea = StrArreglo(i).Split("="c)(0)
 
                 If StrLinea = "BASEDATOS" Then
 

@@ -94,6 +94,7 @@ Partial Class CambioPassword
         '
         'btnCancelar
         '
+        Me.btnCancelar.CausesValidation = False
         Me.btnCancelar.FlatStyle = System.Windows.Forms.FlatStyle.Flat
         Me.btnCancelar.Location = New System.Drawing.Point(162, 102)
         Me.btnCancelar.Name = "btnCancelar"

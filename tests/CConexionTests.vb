@@ -49,9 +49,9 @@ Public Class CConexionTests
             File.WriteAllText(archivo, "")
             conexion.ActualizaINI()
             Assert.Equal({"BASEDATOS=bd1", "PASSWORD=pwd1", "SERVIDOR=srv1", "TIPOSERVIDORMD=SQL Server", "USUARIO=usu1"}, File.ReadAllLines(archivo))
-            File.WriteAllLines(archivo, {"USUARIO=viejo", "SERVIDOR=viejo"})
+            File.WriteAllLines(archivo, {"[Conexion]", "USUARIO=viejo", "SERVIDOR=viejo"})
             conexion.ActualizaINI()
-            Assert.Equal({"USUARIO=usu1", "SERVIDOR=srv1"}, File.ReadAllLines(archivo))
+            Assert.Equal({"[Conexion]", "USUARIO=usu1", "SERVIDOR=srv1"}, File.ReadAllLines(archivo))
         Finally
             File.WriteAllText(archivo, guardado)
         End Try

@@ -88,4 +88,12 @@ Public Class CambioPasswordTests
         Assert.Equal(antes, Estado())
     End Sub
 
+    ''' <summary>A click on Cancelar leaves even while the empty Password box fails its rule.</summary>
+    <Fact>
+    Public Sub CancelarSaleConElPasswordVacio()
+        programa = Inicia(Argumento)
+        Xdotool("search", "--name", """^Cambio de Password$""", "mousemove", "--window", "%1", "265", "123", "sleep", "0.5", "click", "1")
+        Assert.True(programa.WaitForExit(20000))
+    End Sub
+
 End Class
