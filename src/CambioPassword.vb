@@ -60,9 +60,9 @@ Public Class CambioPassword
                     Exit Sub
                 End If
 
-                ' Holds the Encripta output despite its name. It is compared with the stored
-                ' Password column, so Encripta must give the same output for the same input.
-                Dim sPwdDesEncriptado As String = Registro.Encripta(txtPass1.Text)
+                ' Compared with the stored Password column, so Encripta must give the same
+                ' output for the same input.
+                Dim sPwdEncriptado As String = Registro.Encripta(txtPass1.Text)
                 Dim SQL As String = "select Usuario, Password, Nombre, APELLIDOPATERNO, APELLIDOMATERNO from Usuario where Usuario = @Usuario and Password = @Password"
                 Dim dr As DataRow
                 adaptador.SelectCommand = New SqlCommand(SQL, Conexion._coneccion)
@@ -89,7 +89,7 @@ Public Class CambioPassword
                         Exit Sub
                     End If
 
-                    If sPwdDesEncriptado = PsW Then
+                    If sPwdEncriptado = PsW Then
                         MessageBox.Show("Tu password debe ser diferente que el actual", "MINDS", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         txtPass1.Text = ""
                         txtPass1.Focus()
@@ -150,7 +150,6 @@ Public Class CambioPassword
 
 
                 If txtPass1.Text = txtPass2.Text Then
-                    Dim sPwdEncriptado As String = Registro.Encripta(txtPass1.Text)
                     ' Uses lblUsuario.Text, the Tag's first segment, not sUsr. A first cell above
                     ' zero means the password was used recently; an empty result throws into the
                     ' Catch.
