@@ -156,7 +156,7 @@ Public Class CambioPassword
                     Dim sSqlHist As String = "spValidaHistPwd @Usuario, @Password"
                     adaptador.SelectCommand = New SqlCommand(sSqlHist, Conexion._coneccion)
                     adaptador.SelectCommand.Parameters.AddWithValue("@Usuario", lblUsuario.Text)
-                    adaptador.SelectCommand.Parameters.AddWithValue("@Password", If(sPwdEncriptado, ""))
+                    adaptador.SelectCommand.Parameters.AddWithValue("@Password", sPwdEncriptado)
                     adaptador.Fill(ds2)
                     If ds2.Tables(0).Rows(0).Item(0) > 0 Then
                         MessageBox.Show("este password ya ha sido utilizado al menos una vez en los ultimos cambios de Password, intente con otro password", "MINDS", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -174,7 +174,7 @@ Public Class CambioPassword
                     adaptador.SelectCommand = New SqlCommand(SQLCP, Conexion._coneccion)
                     adaptador.SelectCommand.Parameters.AddWithValue("@Fecha", sFecha)
                     adaptador.SelectCommand.Parameters.AddWithValue("@Usuario", lblUsuario.Text)
-                    adaptador.SelectCommand.Parameters.AddWithValue("@Password", If(sPwdEncriptado, ""))
+                    adaptador.SelectCommand.Parameters.AddWithValue("@Password", sPwdEncriptado)
                     ' Fill only runs the procedure here; any rows it returns are appended to ds2
                     ' and never read.
                     adaptador.Fill(ds2)
