@@ -20,12 +20,10 @@ Public Class CConexion
         Dim sArchivo As String = ""
         Dim sLine As String = String.Empty
         Dim StrParam As String = String.Empty
-        Dim Param_Val As String = String.Empty
         Dim Server As String = String.Empty
         Dim DB As String = String.Empty
         Dim user As String = String.Empty
         Dim Pwd As String = String.Empty
-        Dim StrIniFile As String = String.Empty
         Dim tipoServidor As String
 
         Try
@@ -35,14 +33,13 @@ Public Class CConexion
                 sArchivo = Application.StartupPath & "\Conexion_Minds.ini"
             End If
 
-            StrIniFile = sArchivo
-            If Dir(StrIniFile) <> "" Then
+            If Dir(sArchivo) <> "" Then
 
-                Dim fs As New FileStream(StrIniFile, FileMode.Open, FileAccess.Read)
+                Dim fs As New FileStream(sArchivo, FileMode.Open, FileAccess.Read)
                 Dim sr As StreamReader = New StreamReader(fs)
 
                 Do While sr.Peek >= 0
-                    sLine = sr.ReadLine.ToString
+                    sLine = sr.ReadLine
                     ' Keys are recognised by their first three letters, case-insensitive, so
                     ' BASEDATOS, PASSWORD, SERVIDOR, TIPOSERVIDORMD and USUARIO all match. A
                     ' trimmed line shorter than three characters matches none.
